@@ -178,7 +178,7 @@ Public Class frmImport
         For intCntB = 0 To UBound(strDirIDs)
             ' The last path segment is the group name, e.g. "C:\pics\2004-05-01" gives
             ' "2004-05-01". Only names that IsDate accepts are imported.
-            strCheck_DirNm = strDirIDs(intCntB).Substring(strDirIDs(intCntB).LastIndexOf("\") + 1)
+            strCheck_DirNm = strDirIDs(intCntB).Substring(strDirIDs(intCntB).LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
             If IsDate(strCheck_DirNm) Then
                 'ファイル一覧に追加
                 'まずは、対象とするグループで存在しない場合は、新規に追加
@@ -318,7 +318,7 @@ Public Class frmImport
         ' Mirrors the filters in import so the total matches what import will process.
         strDirIDs = Directory.GetDirectories(Me.txtFolder.Text)
         For intCntB = 0 To UBound(strDirIDs)
-            strCheck_DirNm = strDirIDs(intCntB).Substring(strDirIDs(intCntB).LastIndexOf("\") + 1)
+            strCheck_DirNm = strDirIDs(intCntB).Substring(strDirIDs(intCntB).LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
             If IsDate(strCheck_DirNm) Then
                 'ファイル一覧に追加
                 strFileIDs = Directory.GetFiles(strDirIDs(intCntB), "*.jpg")

@@ -613,7 +613,7 @@ Public Class frmMainView
 
         oleread.Close()
         oleconn.Close()
-        Process.Start(Application.StartupPath & "\PhotoPrint504\PhotoPrint.exe")
+        Process.Start(Application.StartupPath & "/PhotoPrint504/PhotoPrint.exe")
     End Sub
 
 
@@ -630,7 +630,7 @@ Public Class frmMainView
             MsgBox("ヘルプファイルが存在しません。", MsgBoxStyle.Exclamation, "ヘルプ表示")
             Exit Sub
         End If
-        Process.Start(Application.StartupPath & "\マニュアル.pdf")
+        Process.Start(Application.StartupPath & "/マニュアル.pdf")
     End Sub
 
     Private Sub mnuDeleteGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDeleteGroup.Click

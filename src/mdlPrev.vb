@@ -26,7 +26,7 @@ Module mdlPrev
         Dim intPrevID As Integer = GetPicName()
         ' This absolute path is stored in preview.previewpath, and DeletePrev deletes rows by that
         ' exact string.
-        Dim strPicName As String = Application.StartupPath & "\preview\" & intPrevID & ".jpg"
+        Dim strPicName As String = Application.StartupPath & "/preview/" & intPrevID & ".jpg"
 
         ' Previews are always 480x360, whatever the source's aspect ratio.
         If img Is Nothing Then
