@@ -91,6 +91,7 @@ Public Class frmMainView
 
     Private Sub GetYear()
         Dim red As OleDbDataReader
+        lstYear.Items.Clear()
         red = clsDb.ExecSelectAuto _
             ("SELECT DISTINCT LEFT(groupdate,4) FROM picgroup")
         While red.Read

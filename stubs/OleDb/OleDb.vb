@@ -21,9 +21,10 @@ Namespace Global.System.Data.OleDb
                     builder.DataSource = strPart.Substring(intEq + 1).Trim().Replace("\"c, Path.DirectorySeparatorChar)
                 End If
             Next
-            ' Jet does not create a missing database file, and neither does this.
+            ' Jet does not create a missing database file, and neither does this. "Default" keeps the
+            ' journal mode that the file sets (WAL, from pictureview.sql).
             builder.FailIfMissing = True
-            Sqlite = New SqliteConnection(builder.ConnectionString)
+            Sqlite = New SqliteConnection(builder.ConnectionString & ";Journal Mode=Default")
             Sqlite.Open()
         End Sub
 
