@@ -91,7 +91,6 @@ Public Class frmMainView
 
     Private Sub GetYear()
         Dim red As OleDbDataReader
-        lstYear.Items.Clear()
         red = clsDb.ExecSelectAuto _
             ("SELECT DISTINCT LEFT(groupdate,4) FROM picgroup")
         While red.Read
@@ -631,7 +630,9 @@ Public Class frmMainView
             MsgBox("ヘルプファイルが存在しません。", MsgBoxStyle.Exclamation, "ヘルプ表示")
             Exit Sub
         End If
-        Process.Start(Application.StartupPath & "/マニュアル.pdf")
+        ' Mono's Process.Start runs no handler for a document, so xdg-open hands the manual to the
+        ' desktop's PDF viewer.
+        Process.Start("xdg-open", """" & Application.StartupPath & "/マニュアル.pdf""")
     End Sub
 
     Private Sub mnuDeleteGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDeleteGroup.Click

@@ -21,7 +21,7 @@ Module Support
         For Each strDir In {Path.Combine(AppDir, "preview"), PicDir}
             If Directory.Exists(strDir) Then Directory.Delete(strDir, True)
         Next
-        Using cn As New SqliteConnection("Data Source=" & Path.Combine(AppDir, "pictureview.db"))
+        Using cn As New SqliteConnection("Data Source=" & Path.Combine(AppDir, "pictureview.db") & ";Journal Mode=Default")
             cn.Open()
             Using cmd = cn.CreateCommand()
                 cmd.CommandText = File.ReadAllText(Path.Combine(AppDir, "pictureview.sql"))
@@ -33,7 +33,7 @@ Module Support
     End Sub
 
     Public Function Scalar(ByVal strSql As String) As Object
-        Using cn As New SqliteConnection("Data Source=" & Path.Combine(AppDir, "pictureview.db"))
+        Using cn As New SqliteConnection("Data Source=" & Path.Combine(AppDir, "pictureview.db") & ";Journal Mode=Default")
             cn.Open()
             Using cmd = cn.CreateCommand()
                 cmd.CommandText = strSql
@@ -80,6 +80,7 @@ Module Support
     Public Sub SelectGroup(ByVal frm As frmMainView, ByVal strYear As String, Optional ByVal intRow As Integer = 0, Optional ByVal strMonth As String = Nothing)
         frm.lstYear.SelectedItem = strYear
         If strMonth IsNot Nothing Then frm.lstMonth.SelectedItem = strMonth
+        frm.lsvGroup.Items(intRow).Selected = False
         frm.lsvGroup.Items(intRow).Selected = True
         Application.DoEvents()
     End Sub
@@ -89,7 +90,7 @@ Module Support
         Try
             frm.GetType().GetMethod(strName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {sender, EventArgs.Empty})
         Catch ex As TargetInvocationException
-            Throw ex.InnerException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
         End Try
     End Sub
 
@@ -105,7 +106,7 @@ Module Support
     Public Function Dialogs(ByVal action As Action, ByVal ParamArray replies() As Object) As List(Of String)
         Dim said As New List(Of String)
         Dim intNext As Integer = 0
-        Dim handled As New List(Of Form)
+        Dim handled As New List(Of Form)(Application.OpenForms.Cast(Of Form))
         Dim tmr As New Timer With {.Interval = 30}
         AddHandler tmr.Tick,
             Sub()
