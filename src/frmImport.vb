@@ -154,6 +154,8 @@ Public Class frmImport
             WriteIni("Import", Me.txtFolder.Text, Application.StartupPath & "\pictureview.ini")
         End If
 
+        ' Cleared so that a cancel from an earlier run does not stop this one.
+        blnCancel = False
         '取り込む写真の総数を取得！
         intPicCnt = GetImportCnt()
 
@@ -172,8 +174,6 @@ Public Class frmImport
 
         intImportCnt = 0
 
-        ' Cleared so that a cancel from an earlier run does not stop this one.
-        blnCancel = False
         strDirIDs = Directory.GetDirectories(Me.txtFolder.Text)
         For intCntB = 0 To UBound(strDirIDs)
             ' The last path segment is the group name, e.g. "C:\pics\2004-05-01" gives

@@ -153,16 +153,14 @@ Public Class RuleTests
         Assert.Equal({"フォルダが不適切です。"}, Dialogs(Sub() frm.cmdImport.PerformClick(), DialogResult.OK))
 
         frm.txtFolder.Text = strRoot
-        AddHandler frm.lblMessage.TextChanged, Sub()
-                                                   If frm.lblMessage.Text.StartsWith("取り込み中・・・") Then frm.cmdCancel.PerformClick()
-                                               End Sub
+        Dim cancel As EventHandler = Sub()
+                                         If frm.lblMessage.Text.StartsWith("取り込み中・・・") Then frm.cmdCancel.PerformClick()
+                                     End Sub
+        AddHandler frm.lblMessage.TextChanged, cancel
         Assert.Equal({"1枚 取り込みました。"}, Dialogs(Sub() frm.cmdImport.PerformClick(), DialogResult.OK))
-        frm.Dispose()
+        RemoveHandler frm.lblMessage.TextChanged, cancel
 
-        frm = New frmImport
-        frm.Show()
-        frm.chkMakePrev.Checked = False
-        frm.txtFolder.Text = strRoot
+        ' The same screen again: the earlier cancel does not stop the count of what is left.
         Assert.Equal({"2枚 取り込みました。"}, Dialogs(Sub() frm.cmdImport.PerformClick(), DialogResult.OK))
         Assert.Equal({"取り込める画像はありません。"}, Dialogs(Sub() frm.cmdImport.PerformClick(), DialogResult.OK))
         Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM picgroup"))
