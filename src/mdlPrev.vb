@@ -115,7 +115,9 @@ Module mdlPrev
         'グループ未選択ならプレビューフォルダ中のJPG全削除
         If (strGroupName = "" And strGroupDate = "") Then
 
-            ' Deletes only the files; preview rows and picture.previewid stay as they are.
+            ' Every preview row goes and picture.previewid is cleared, then the files.
+            clsdbw.ExecAuto("DELETE FROM preview")
+            clsdbw.ExecAuto("UPDATE picture SET previewid=NULL WHERE previewid IS NOT NULL")
             If Not Directory.Exists(Application.StartupPath & "/preview") Then
                 Exit Sub
             End If

@@ -125,7 +125,10 @@ Public Class RuleTests
         g_strSelectDate = ""
         Assert.Equal({"ｸﾞﾙｰﾌﾟが選択されていkません。"}, Dialogs(Sub() Handler(frm, "mnuDeletePrev_Click"), DialogResult.OK))
         Assert.Empty(Directory.GetFiles(Path.Combine(AppDir, "preview")))
-        Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM preview"))
+        Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM preview"))
+        Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM picture WHERE previewid IS NOT NULL"))
+        SelectGroup(frm, "2024", 1)
+        Assert.EndsWith(vbLf & "実画像表示", frm.lbl3.Text)
     End Sub
 
     <Fact>
