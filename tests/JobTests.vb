@@ -9,7 +9,7 @@ Public Class JobTests
     End Sub
 
     Private Shared Function Items(ByVal list As IEnumerable) As String()
-        Return list.Cast(Of Object).Select(Function(o) CStr(o)).OrderBy(Function(s) s).ToArray()
+        Return list.Cast(Of Object).Select(Function(o) CStr(o)).ToArray()
     End Function
 
     Private Shared Function ImportScreen(ByVal frmMain As frmMainView) As frmImport
@@ -19,16 +19,16 @@ Public Class JobTests
 
     <Fact>
     Public Sub Start_ListsEachYearThatHasAGroup()
-        AddGroup("20230105new-year", 1)
         AddGroup("20240315trip", 1)
+        AddGroup("20230105new-year", 1)
         AddGroup("20240401hanami", 1)
         Assert.Equal({"2023", "2024"}, Items(OpenMain().lstYear.Items))
     End Sub
 
     <Fact>
     Public Sub BrowseGroups_YearThenMonthLeavesHiddenGroupsOut()
-        AddGroup("20240315trip", 1)
         AddGroup("20240401hanami", 1)
+        AddGroup("20240315trip", 1)
         AddGroup("20240420secret", 1, 1)
         Dim frm = OpenMain()
         frm.lstYear.SelectedItem = "2024"

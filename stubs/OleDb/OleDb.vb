@@ -64,7 +64,9 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>
         ''' Jet's LEFT(x,n) and MID(x,s,n) become SQLite's substr(x,1,n) and substr(x,s,n). Text
-        ''' between single quotes stays as it is.
+        ''' between single quotes stays as it is. Jet gives the rows of a SELECT DISTINCT sorted,
+        ''' SQLite in the order it meets them: one without ORDER BY gets ORDER BY 1, as the
+        ''' program's DISTINCT queries select one column.
         ''' </summary>
         Friend Shared Function ToSqlite(ByVal strSql As String) As String
             Dim strParts() As String = strSql.Split("'"c)
@@ -72,7 +74,11 @@ Namespace Global.System.Data.OleDb
                 strParts(intIdx) = Regex.Replace(strParts(intIdx), "\bLEFT\s*\(([^,()]+),", "substr($1,1,", RegexOptions.IgnoreCase)
                 strParts(intIdx) = Regex.Replace(strParts(intIdx), "\bMID\s*\(", "substr(", RegexOptions.IgnoreCase)
             Next
-            Return String.Join("'", strParts)
+            strSql = String.Join("'", strParts)
+            If Regex.IsMatch(strSql, "^\s*SELECT\s+DISTINCT\b", RegexOptions.IgnoreCase) AndAlso Not Regex.IsMatch(strSql, "\bORDER\s+BY\b", RegexOptions.IgnoreCase) Then
+                strSql &= " ORDER BY 1"
+            End If
+            Return strSql
         End Function
     End Class
 
