@@ -57,10 +57,14 @@ Public Class clsMyDb
     Public Sub ExecAuto(ByVal strSql As String)
         cn.ConnectionString = g_strConStr
         cn.Open()
-        cmd = cn.CreateCommand
-        cmd.CommandText = strSql
-        cmd.ExecuteNonQuery()
-        cn.Close()
+        ' Closed even when the statement fails, so the next call can open it again.
+        Try
+            cmd = cn.CreateCommand
+            cmd.CommandText = strSql
+            cmd.ExecuteNonQuery()
+        Finally
+            cn.Close()
+        End Try
     End Sub
     '*******************************
     '引数：strTableName -> [I/-] データの有無を調べたいテーブル

@@ -65,7 +65,7 @@ Public Class clsPicDraw
         rs = clsDb.ExecSelectAuto("SELECT pic.id, pic.width , pic.height , pic.comment, pre.previewpath " & _
                                   "FROM picture pic LEFT OUTER JOIN preview pre ON pic.previewid = pre.previewid " & _
                                   "WHERE pic.groupid =(SELECT groupid FROM picgroup WHERE groupdate='" & Replace(g_strSelectDate, "'", "''") & _
-                                  "' AND groupname='" & Replace(g_strSelectGName, "'", "''") & " ') ORDER BY pic.id")
+                                  "' AND groupname='" & Replace(g_strSelectGName, "'", "''") & "') ORDER BY pic.id")
         'レコードの該当場所へ移動
         For intLoopCnt = -1 To intReadIdx - 1
             ' The loop reads intReadIdx + 1 rows. For example, index 0 reads one row and index 2
@@ -122,7 +122,8 @@ Public Class clsPicDraw
         End While
         If Not bm Is Nothing Then
             ' Drawing goes straight to the control surface, so any later repaint of the PictureBox
-            ' erases it.
+            ' erases it. The surface of an earlier draw is released first.
+            If Not g Is Nothing Then g.Dispose()
             g = PicBox.CreateGraphics
             g.DrawImage(bm, 0, 0, PicBox.Width, PicBox.Height)
         End If
@@ -141,6 +142,7 @@ Public Class clsPicDraw
             Sleep(5)
         End While
         If Not bm Is Nothing Then
+            If Not g Is Nothing Then g.Dispose()
             g = PicBox.CreateGraphics
             g.DrawImage(bm, 0, 0, PicBox.Width, PicBox.Height)
         End If

@@ -23,15 +23,19 @@ Partial Public Class frmHiddenGroup
         Me.FormBorderStyle = FormBorderStyle.FixedSingle
         cn.ConnectionString = g_strConStr
         cn.Open()
-        cm = cn.CreateCommand
-        cm.CommandText = "SELECT groupname,groupdate FROM picgroup WHERE hidden_flag=1"
-        ds = cm.ExecuteReader
-        Do While ds.Read
-            strDate = ds("groupdate")
-            lstHidden.Items.Add(strDate.Substring(0, 4) & "/" & strDate.Substring(4, 2) & "/" & strDate.Substring(6, 2) & " " & ds(0))
-        Loop
-        ds.Close()
-        cn.Close()
+        ' The connection, and with it the reader, is closed even when reading fails.
+        Try
+            cm = cn.CreateCommand
+            cm.CommandText = "SELECT groupname,groupdate FROM picgroup WHERE hidden_flag=1"
+            ds = cm.ExecuteReader
+            Do While ds.Read
+                strDate = ds("groupdate")
+                lstHidden.Items.Add(strDate.Substring(0, 4) & "/" & strDate.Substring(4, 2) & "/" & strDate.Substring(6, 2) & " " & ds(0))
+            Loop
+            ds.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
     Private Sub cmdKaijo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdKaijo.Click
@@ -50,12 +54,15 @@ Partial Public Class frmHiddenGroup
         strGname = CStr(lstHidden.SelectedItem).Substring(11)
         cn.ConnectionString = g_strConStr
         cn.Open()
-        cm = cn.CreateCommand
-        cm.CommandText = "UPDATE picgroup SET hidden_flag=0 WHERE groupdate=? AND groupname=?"
-        cm.Parameters.AddWithValue("?", strDate)
-        cm.Parameters.AddWithValue("?", strGname)
-        cm.ExecuteNonQuery()
-        cn.Close()
+        Try
+            cm = cn.CreateCommand
+            cm.CommandText = "UPDATE picgroup SET hidden_flag=0 WHERE groupdate=? AND groupname=?"
+            cm.Parameters.AddWithValue("?", strDate)
+            cm.Parameters.AddWithValue("?", strGname)
+            cm.ExecuteNonQuery()
+        Finally
+            cn.Close()
+        End Try
         ' The item is removed only after the UPDATE has run, so if ExecuteNonQuery throws, the
         ' item stays listed.
         lstHidden.Items.Remove(lstHidden.SelectedItem)

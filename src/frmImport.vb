@@ -74,8 +74,8 @@ Public Class frmImport
             dlg.RootFolder = Environment.SpecialFolder.MyComputer
         Else
             dlg.RootFolder = Environment.SpecialFolder.Desktop
+            dlg.SelectedPath = Application.StartupPath
         End If
-        dlg.SelectedPath = Application.StartupPath
         dlg.ShowNewFolderButton = False
         If dlg.ShowDialog(Me) = DialogResult.OK Then
             Return dlg.SelectedPath
@@ -115,12 +115,17 @@ Public Class frmImport
         ConrolEnable(True)
 
         ' Dispatches on the item text. Renaming an item in Form1_Load means changing it here too.
-        Select Case lstMethod.SelectedItem
-            Case "一括インポート"
-                Call import()
-            Case "１グループインポート"
-                Call import2()
-        End Select
+        ' A file that can't be read stops the import with a message, and the buttons come back.
+        Try
+            Select Case lstMethod.SelectedItem
+                Case "一括インポート"
+                    Call import()
+                Case "１グループインポート"
+                    Call import2()
+            End Select
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "エラー")
+        End Try
 
         ConrolEnable(False)
 
@@ -193,11 +198,17 @@ Public Class frmImport
                     'まずは存在チェック
                     If clsDb.DataExist("picture", "id", strFileIDs(intCntA)) Then
                         '１．ファイルの高さ・幅の取得
+                        ' The stream stays open while img is in use, as an Image from FromStream
+                        ' needs it.
                         fs = New FileStream(strFileIDs(intCntA), FileMode.Open, FileAccess.Read)
-                        img = Image.FromStream(fs)            'Webとかでも使える
+                        Try
+                            img = Image.FromStream(fs)            'Webとかでも使える
+                        Catch
+                            fs.Close()
+                            Throw
+                        End Try
                         lngHeight = img.Height
                         lngWidth = img.Width
-                        fs.Close()
 
                         '２．DBに登録
                         clsDb.ExecAuto("INSERT INTO picture VALUES('" & Replace(strFileIDs(intCntA), "'", "''") & "',NULL," & lngWidth & "," & lngHeight & ",0,NULL,'" & Replace(strDirIDs(intCntB), "'", "''") & "')")
@@ -209,6 +220,7 @@ Public Class frmImport
 
                         'メモリの解放
                         img.Dispose()
+                        fs.Close()
 
                         'プログレスバー進捗
                         intImportCnt = intImportCnt + 1
@@ -273,11 +285,16 @@ Public Class frmImport
             'まずは存在チェック
             If clsDb.DataExist("picture", "id", strFileIDs(intCntA)) Then
                 '１．ファイルの高さ・幅の取得
+                ' As in import, the stream stays open while img is in use.
                 fs = New FileStream(strFileIDs(intCntA), FileMode.Open, FileAccess.Read)
-                img = Image.FromStream(fs)            'Webとかでも使える
+                Try
+                    img = Image.FromStream(fs)            'Webとかでも使える
+                Catch
+                    fs.Close()
+                    Throw
+                End Try
                 lngHeight = img.Height
                 lngWidth = img.Width
-                fs.Close()
                 '２．DBに登録
                 If Me.chkMakePrev.Checked Then
                     '３－１．プレビュー作成
@@ -290,6 +307,7 @@ Public Class frmImport
                 End If
                 'メモリの解放
                 img.Dispose()
+                fs.Close()
 
                 'プログレスバー進捗
                 intImportCnt = intImportCnt + 1

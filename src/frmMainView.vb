@@ -91,12 +91,16 @@ Public Class frmMainView
 
     Private Sub GetYear()
         Dim red As OleDbDataReader
+        ' The list is refilled, and the chosen year is chosen again while it still has a group.
+        Dim objYear As Object = lstYear.SelectedItem
+        lstYear.Items.Clear()
         red = clsDb.ExecSelectAuto _
             ("SELECT DISTINCT LEFT(groupdate,4) FROM picgroup")
         While red.Read
             lstYear.Items.Add(red.Item(0))
         End While
         clsDb.CloseDb()
+        lstYear.SelectedItem = objYear
     End Sub
 
     Private Sub GetMonth()
@@ -117,6 +121,9 @@ Public Class frmMainView
         Dim strAry(1) As String
         'ListView
         lsvGroup.Items.Clear()
+        ' With no year chosen, for example after the chosen year's last group was deleted, the
+        ' list stays empty.
+        If lstYear.SelectedItem Is Nothing Then Exit Sub
         If Not lstYear.SelectedItem Is Nothing And Not lstMonth.SelectedItem Is Nothing Then
             ' With a month chosen, the filter is the year plus month prefix. Otherwise it is the
             ' year alone. Hidden groups (hidden_flag=1) are always left out.
@@ -457,8 +464,10 @@ Public Class frmMainView
             shtIdx = CShort(cmnu.SourceControl.Name.Substring(3, 1))
         End If
         If File.Exists(strIdBox(shtIdx)) Then
-            Clipboard.SetDataObject(System.Drawing.Image.FromStream( _
-                New FileStream(strIdBox(shtIdx), FileMode.Open, FileAccess.Read), True))
+            ' The image is copied onto the clipboard at once, so its file can be closed after.
+            Dim fs As New FileStream(strIdBox(shtIdx), FileMode.Open, FileAccess.Read)
+            Clipboard.SetDataObject(System.Drawing.Image.FromStream(fs, True), True)
+            fs.Close()
         End If
 
     End Sub
@@ -528,9 +537,7 @@ Public Class frmMainView
             "(SELECT groupid FROM picgroup WHERE groupdate=?" & _
             " AND groupname=?) ORDER BY pic.id"
         olecmd.Parameters.AddWithValue("groupdate", g_strSelectDate)
-        ' Here the name is compared with one trailing space appended. The hide and rename
-        ' statements compare it without that space.
-        olecmd.Parameters.AddWithValue("groupname", g_strSelectGName & " ")
+        olecmd.Parameters.AddWithValue("groupname", g_strSelectGName)
         oledr = olecmd.ExecuteReader
         While oledr.Read()
             MakePreview(CStr(oledr(0)), Nothing)
@@ -570,9 +577,10 @@ Public Class frmMainView
         Dim intTemp1, intTemp2 As Long
         Dim intTemp3 As Integer
         ' Both dates are counted in months as year * 12 + month. A difference of 14 gives
-        ' "1年2ヶ月前", 12 gives "1年前" and 5 gives "5ヶ月前".
+        ' "1年2ヶ月前", 12 gives "1年前" and 5 gives "5ヶ月前". The group's month comes from its
+        ' date, as no month need be chosen in the list.
         intTemp1 = CLng(Format(Now, "yyyy") * 12 + Format(Now, "MM"))
-        intTemp2 = CInt(lstYear.SelectedItem) * 12 + lstMonth.SelectedItem
+        intTemp2 = CInt(lstYear.SelectedItem) * 12 + CInt(g_strSelectDate.Substring(4, 2))
         intTemp3 = CInt(intTemp1 - intTemp2)
         Select Case intTemp3
             Case 0
@@ -604,7 +612,7 @@ Public Class frmMainView
         olecmd.CommandText = "SELECT groupid FROM picgroup WHERE groupdate=?" & _
             " AND groupname=? "
         olecmd.Parameters.AddWithValue("groupdate", g_strSelectDate)
-        olecmd.Parameters.AddWithValue("groupname", g_strSelectGName & " ")
+        olecmd.Parameters.AddWithValue("groupname", g_strSelectGName)
         oleread = olecmd.ExecuteReader
         oleread.Read()
         strFolder = CStr(oleread(0))
@@ -658,7 +666,7 @@ Public Class frmMainView
         olecmd.CommandText = "SELECT groupid FROM picgroup WHERE groupdate=?" & _
             " AND groupname=? "
         olecmd.Parameters.AddWithValue("groupdate", g_strSelectDate)
-        olecmd.Parameters.AddWithValue("groupname", g_strSelectGName & " ")
+        olecmd.Parameters.AddWithValue("groupname", g_strSelectGName)
         oleRed = olecmd.ExecuteReader
         oleRed.Read()
         strGroupId = CStr(oleRed(0))

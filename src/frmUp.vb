@@ -58,6 +58,7 @@ Public Class frmUp
 
         Dim old_file As System.IO.FileStream
         Dim Graphics1 As Graphics
+        Dim old_image As Image
 
         Dim i As Int16
 
@@ -70,10 +71,9 @@ Public Class frmUp
         oleCmd.CommandText = "SELECT pic.id FROM picture pic LEFT OUTER JOIN preview pre ON pic.previewid = pre.previewid " & _
                 "WHERE pic.groupid =(SELECT groupid FROM picgroup WHERE groupdate=? AND groupname=?)" & _
                 " ORDER BY pic.id"
-        ' OLE DB binds ? markers by order, not by name. The name gets one trailing space, as in
-        ' mdlPrev.DeletePrev.
+        ' OLE DB binds ? markers by order, not by name.
         oleCmd.Parameters.AddWithValue("@groupdate", g_strSelectDate & "")
-        oleCmd.Parameters.AddWithValue("@groupname", g_strSelectGName & " ")
+        oleCmd.Parameters.AddWithValue("@groupname", g_strSelectGName)
 
         oleRet = oleCmd.ExecuteReader
 
@@ -86,13 +86,17 @@ Public Class frmUp
             strFilePathName = oleRet(0)
             'ピクチャーボックスに画像描画処理
             old_file = New System.IO.FileStream(strFilePathName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            ' Always rendered at 480x360; picV stretches it to the size chosen in cmbSize.
+            ' Always rendered at 480x360; picV stretches it to the size chosen in cmbSize. The
+            ' previous render and the decoded file are released once they are no longer shown.
+            If Not picV.Image Is Nothing Then picV.Image.Dispose()
             picV.Image = New Bitmap(480, 360)
             Graphics1 = Graphics.FromImage(picV.Image)
-            Graphics1.DrawImage(Image.FromStream(old_file), 0, 0, 480, 360)
+            old_image = Image.FromStream(old_file)
+            Graphics1.DrawImage(old_image, 0, 0, 480, 360)
+            old_image.Dispose()
             Graphics1.Dispose()
             old_file.Close()
-        Catch ex As DivideByZeroException
+        Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.Exclamation, "Error")
         End Try
 
@@ -143,11 +147,13 @@ Public Class frmUp
         Dim imgs As Image
         Dim fs As FileStream
 
-        ' Copies the original file at full size, not the 480x360 render.
+        ' Copies the original file at full size, not the 480x360 render. It goes onto the
+        ' clipboard at once, so the file can be closed after.
         fs = New FileStream(strFilePathName, FileMode.Open, FileAccess.Read)
         imgs = Image.FromStream(fs, True)
 
-        Clipboard.SetDataObject(imgs)
+        Clipboard.SetDataObject(imgs, True)
+        fs.Close()
     End Sub
 
     Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click

@@ -21,6 +21,7 @@ Module mdlPrev
         Dim old_file As FileStream
         Dim Graphics1 As Graphics
         Dim newImage As Image
+        Dim oldImage As Image
 
         'プレビュー画像生成と保存
         Dim intPrevID As Integer = GetPicName()
@@ -33,7 +34,9 @@ Module mdlPrev
             old_file = New FileStream(strPicPath, FileMode.Open, FileAccess.Read)
             newImage = New Bitmap(480, 360)
             Graphics1 = Graphics.FromImage(newImage)
-            Graphics1.DrawImage(Image.FromStream(old_file), 0, 0, 480, 360)
+            oldImage = Image.FromStream(old_file)
+            Graphics1.DrawImage(oldImage, 0, 0, 480, 360)
+            oldImage.Dispose()
             'キャンバスに描画された画像をファイルに保存する
             newImage.Save(strPicName, System.Drawing.Imaging.ImageFormat.Jpeg)
             newImage.Dispose()
@@ -109,7 +112,7 @@ Module mdlPrev
         clsdbw.SetConnectionString = g_strConStr
 
         ' The arguments only pick the branch. The group comes from g_strSelectDate and
-        ' g_strSelectGName, with the name matched plus one trailing space, as in frmUp.DispPic.
+        ' g_strSelectGName.
         Dim dtrA As OleDbDataReader
 
         'グループ未選択ならプレビューフォルダ中のJPG全削除
@@ -132,7 +135,7 @@ Module mdlPrev
         Else
             'dbからプレビュー情報取得
             dtrA = clsdb.ExecSelectAuto("SELECT pre.previewpath FROM picture pic LEFT OUTER JOIN preview pre ON pic.previewid = pre.previewid " & _
-                "WHERE pic.groupid =(SELECT groupid FROM picgroup WHERE groupdate='" & Replace(g_strSelectDate, "'", "''") & "' AND groupname='" & Replace(g_strSelectGName, "'", "''") & " ')" & _
+                "WHERE pic.groupid =(SELECT groupid FROM picgroup WHERE groupdate='" & Replace(g_strSelectDate, "'", "''") & "' AND groupname='" & Replace(g_strSelectGName, "'", "''") & "')" & _
                 " AND pic.previewid IS NOT NULL ORDER BY pic.id")
 
             While dtrA.Read()
@@ -146,7 +149,7 @@ Module mdlPrev
 
 
             'プレビュー再設定
-            clsdbw.ExecAuto("UPDATE picture SET previewid=NULL WHERE groupid =(SELECT groupid FROM picgroup WHERE groupdate='" & Replace(g_strSelectDate, "'", "''") & "' AND groupname='" & Replace(g_strSelectGName, "'", "''") & " ')" & _
+            clsdbw.ExecAuto("UPDATE picture SET previewid=NULL WHERE groupid =(SELECT groupid FROM picgroup WHERE groupdate='" & Replace(g_strSelectDate, "'", "''") & "' AND groupname='" & Replace(g_strSelectGName, "'", "''") & "')" & _
                 " AND previewid IS NOT NULL")
 
             clsdb.CloseDb()

@@ -110,6 +110,14 @@ Public Class JobTests
         Assert.Equal(5L, Scalar("SELECT COUNT(*) FROM picture"))
         Assert.Equal(Path.Combine(PicDir, "import"), ReadIni("Import", Path.Combine(AppDir, "pictureview.ini")))
         Assert.False(frm.cmdCancel.Enabled)
+
+        ' A file that is no picture stops the import with a message; the buttons come back and
+        ' the file is not held open.
+        Dim strBad = Path.Combine(PicDir, "import", "20240315trip", "bad.jpg")
+        File.WriteAllText(strBad, "not a picture")
+        Assert.Single(Dialogs(Sub() frm.cmdImport.PerformClick(), DialogResult.OK))
+        Assert.True(frm.cmdImport.Enabled And frm.cmdClose.Enabled)
+        File.Open(strBad, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
     End Sub
 
     <Fact>
@@ -127,6 +135,11 @@ Public Class JobTests
         Assert.Equal("運動会", Scalar("SELECT groupname FROM picgroup WHERE groupid='" & strDir & "' AND groupdate='20240506'"))
         Assert.Equal(3L, Scalar("SELECT COUNT(*) FROM picture WHERE groupid='" & strDir & "' AND previewid IS NOT NULL"))
         Assert.Equal(3, Directory.GetFiles(Path.Combine(AppDir, "preview"), "*.jpg").Length)
+
+        File.WriteAllText(Path.Combine(strDir, "bad.jpg"), "not a picture")
+        Assert.Single(Dialogs(Sub() frm.cmdImport.PerformClick(), DialogResult.OK))
+        Assert.True(frm.cmdImport.Enabled)
+        File.Open(Path.Combine(strDir, "bad.jpg"), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
     End Sub
 
     <Fact>
@@ -246,6 +259,13 @@ Public Class JobTests
         Assert.Empty(Directory.GetFiles(Path.Combine(AppDir, "preview")))
         Assert.Equal("20241102sports", frm.lsvGroup.Items(0).SubItems(1).Text)
         Assert.Equal("グループを削除しました。", frm.stbpanel3.Text)
+        Assert.Equal({"2024"}, Items(frm.lstYear.Items))
+
+        ' The year's last group: the year leaves the list, and no group is listed.
+        SelectGroup(frm, "2024")
+        Dialogs(Sub() Handler(frm, "mnuDeleteGroup_Click"), DialogResult.Yes)
+        Assert.Empty(frm.lstYear.Items)
+        Assert.Equal(0, frm.lsvGroup.Items.Count)
     End Sub
 
     <Fact>
@@ -285,6 +305,15 @@ Public Class JobTests
                                         Assert.Equal("1/3", CType(dlg, frmUp).lblCurrent.Text)
                                         dlg.Close()
                                     End Sub))
+
+        ' A picture file gone from the disk: scrolling to it says so, and the view goes on.
+        File.Delete(Path.Combine(strDir, "p02.jpg"))
+        Dim frmGone As New frmUp
+        frmGone.Show()
+        Dim said = Dialogs(Sub() frmGone.hsb.Value = 1, DialogResult.OK)
+        Assert.StartsWith("System.IO.FileNotFoundException", said(0))
+        Assert.Equal("2/3", frmGone.lblCurrent.Text)
+        frmGone.Close()
     End Sub
 
     <Fact>
