@@ -32,9 +32,14 @@ Module mdlPrev
         ' Previews are always 480x360, whatever the source's aspect ratio.
         If img Is Nothing Then
             old_file = New FileStream(strPicPath, FileMode.Open, FileAccess.Read)
+            Try
+                oldImage = Image.FromStream(old_file)
+            Catch
+                old_file.Close()
+                Throw
+            End Try
             newImage = New Bitmap(480, 360)
             Graphics1 = Graphics.FromImage(newImage)
-            oldImage = Image.FromStream(old_file)
             Graphics1.DrawImage(oldImage, 0, 0, 480, 360)
             oldImage.Dispose()
             'キャンバスに描画された画像をファイルに保存する

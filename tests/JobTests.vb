@@ -216,7 +216,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub MakePreviews_WritesPreviewFilesAndThumbnailsUseThem()
-        AddGroup("20240315trip", 3)
+        Dim strDir = AddGroup("20240315trip", 3)
         Dim frm = OpenMain()
         SelectGroup(frm, "2024")
         Handler(frm, "mnuMakePrev_Click")
@@ -231,6 +231,12 @@ Public Class JobTests
         Assert.Equal(3L, Scalar("SELECT COUNT(*) FROM picture WHERE previewid IS NOT NULL"))
         SelectGroup(frm, "2024")
         Assert.EndsWith(vbLf & "ﾌﾟﾚﾋﾞｭｰ画像表示", frm.lbl3.Text)
+
+        ' A file that is no picture makes no preview and is not held open.
+        Dim strBad = Path.Combine(strDir, "bad.jpg")
+        File.WriteAllText(strBad, "not a picture")
+        Assert.ThrowsAny(Of Exception)(Function() MakePreview(strBad, Nothing))
+        File.Open(strBad, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
     End Sub
 
     <Fact>
