@@ -119,19 +119,19 @@ Public Class frmUp
             Case 1
                 picV.Width = 320
                 picV.Height = 240
-                WriteIni("UpViewSize", CType(1, String), Application.StartupPath & "\pictureview.ini")
+                WriteIni("UpViewSize", "1", Application.StartupPath & "\pictureview.ini")
             Case 2
                 picV.Width = 640
                 picV.Height = 480
-                WriteIni("UpViewSize", CType(2, String), Application.StartupPath & "\pictureview.ini")
+                WriteIni("UpViewSize", "2", Application.StartupPath & "\pictureview.ini")
             Case 3
                 picV.Width = 800
                 picV.Height = 600
-                WriteIni("UpViewSize", CType(3, String), Application.StartupPath & "\pictureview.ini")
+                WriteIni("UpViewSize", "3", Application.StartupPath & "\pictureview.ini")
             Case 4
                 picV.Width = 960
                 picV.Height = 720
-                WriteIni("UpViewSize", CType(4, String), Application.StartupPath & "\pictureview.ini")
+                WriteIni("UpViewSize", "4", Application.StartupPath & "\pictureview.ini")
         End Select
     End Sub
 
