@@ -219,7 +219,7 @@ Public Class frmMainView
         Dim lngTime, lngEnd As Long
         Dim shtDif As Int16
         Dim shtFrom, shtTo, shtstep As Int16
-        Dim lngCurrId As Int16
+        Dim shtPicIdx As Int16
         Dim shtIdx, shtIdx2 As Int16
 
         ' shtDif is how far the window moved since the last draw. Slot s shows picture
@@ -243,7 +243,7 @@ Public Class frmMainView
 
         For shtIdx = shtFrom To shtTo Step shtstep
 
-            lngCurrId = intCurrentIdx + (shtIdx - 3)
+            shtPicIdx = intCurrentIdx + (shtIdx - 3)
 
             ' A slot is loaded fresh when its source slot lies outside 1 to 5 or when the whole
             ' window is being redrawn. Otherwise it copies the image, label, comment and Id of the
@@ -251,11 +251,11 @@ Public Class frmMainView
             If (shtIdx + shtDif > 5) Or (shtIdx + shtDif <= 0) Or (shtDif = 0) Then
                 ' Positions before the first picture or past the last are left empty. For example,
                 ' at index 0, slots 1 and 2 are blank.
-                If lngCurrId < 0 Or lngCurrId > (intPicCnt - 1) Then
+                If shtPicIdx < 0 Or shtPicIdx > (intPicCnt - 1) Then
                     clspic(shtIdx).SetPic(-1)
                     clspic(shtIdx).ClearPic()
                 Else
-                    clspic(shtIdx).SetPic(CInt(lngCurrId))
+                    clspic(shtIdx).SetPic(shtPicIdx)
                 End If
             Else
                 If Not clspic(shtIdx + shtDif).image Is Nothing Then
@@ -566,7 +566,7 @@ Public Class frmMainView
             If strIdBox(3) = "" Then Exit Sub
         Else
             shtIdx = CInt(CStr(sender.name).Substring(3, 1))
-            g_intDbClickIdx = CShort((intCurrentIdx + ((shtIdx - 3))))
+            g_intDbClickIdx = CShort(intCurrentIdx + shtIdx - 3)
             If strIdBox(shtIdx) = "" Then Exit Sub
         End If
 
