@@ -574,24 +574,24 @@ Public Class frmMainView
     End Sub
 
     Private Function GetPassage() As String
-        Dim intTemp1, intTemp2 As Long
-        Dim intTemp3 As Integer
+        Dim lngNowMonths, lngGroupMonths As Long
+        Dim intMonthsAgo As Integer
         ' Both dates are counted in months as year * 12 + month. A difference of 14 gives
         ' "1年2ヶ月前", 12 gives "1年前" and 5 gives "5ヶ月前". The group's month comes from its
         ' date, as no month need be chosen in the list.
-        intTemp1 = CLng(Format(Now, "yyyy") * 12 + Format(Now, "MM"))
-        intTemp2 = CInt(lstYear.SelectedItem) * 12 + CInt(g_strSelectDate.Substring(4, 2))
-        intTemp3 = CInt(intTemp1 - intTemp2)
-        Select Case intTemp3
+        lngNowMonths = CLng(Format(Now, "yyyy") * 12 + Format(Now, "MM"))
+        lngGroupMonths = CInt(lstYear.SelectedItem) * 12 + CInt(g_strSelectDate.Substring(4, 2))
+        intMonthsAgo = CInt(lngNowMonths - lngGroupMonths)
+        Select Case intMonthsAgo
             Case 0
                 Return "当月"
             Case Else
-                If intTemp3 Mod 12 > 0 And intTemp3 / 12 >= 1 Then
-                    Return Int(intTemp3 / 12) & "年" & intTemp3 Mod 12 & "ヶ月前"
-                ElseIf intTemp3 Mod 12 > 0 And intTemp3 / 12 < 1 Then
-                    Return CStr(intTemp3 Mod 12) & "ヶ月前"
-                ElseIf intTemp3 Mod 12 = 0 Then
-                    Return CInt(intTemp3 / 12) & "年前"
+                If intMonthsAgo Mod 12 > 0 And intMonthsAgo / 12 >= 1 Then
+                    Return Int(intMonthsAgo / 12) & "年" & intMonthsAgo Mod 12 & "ヶ月前"
+                ElseIf intMonthsAgo Mod 12 > 0 And intMonthsAgo / 12 < 1 Then
+                    Return CStr(intMonthsAgo Mod 12) & "ヶ月前"
+                ElseIf intMonthsAgo Mod 12 = 0 Then
+                    Return CInt(intMonthsAgo / 12) & "年前"
                 End If
         End Select
     End Function
